@@ -65,8 +65,6 @@ Public Class StyleLibraryComboBox
         Me.DropDownStyle = ComboBoxStyle.DropDownList
 
         If Me.Items.Count <> 0 Then Me.SelectedIndex = 0
-        ' Init turns read-only items back on, overriding the False set in the constructor.
-        ReadOnlyItemsEnabled = True
     End Sub
 
 #End Region

@@ -35,16 +35,16 @@ Public Class StyleLibraryCommon
         Dim isProjectRead As Boolean
         Dim isProjectWrite As Boolean
 
-        ' Bit 4 set without bit 2 gives ManagementOn. Both bits set gives ManagementReadOnly.
+        ' Bit 4 set without bit 2 gives ManagementReadOnly. Both bits set gives ManagementOn.
         ' Anything else gives ManagementOff.
         If (locateOp And 4) = 4 Then isProjectRead = True Else isProjectRead = False
         If (locateOp And 2) = 2 Then isProjectWrite = True Else isProjectWrite = False
 
 
         If isProjectRead And Not (isProjectWrite) Then
-            Return StyleManagementStatusEnum.ManagementOn
-        ElseIf isProjectRead And isProjectWrite Then
             Return StyleManagementStatusEnum.ManagementReadOnly
+        ElseIf isProjectRead And isProjectWrite Then
+            Return StyleManagementStatusEnum.ManagementOn
         Else
             Return StyleManagementStatusEnum.ManagementOff
         End If

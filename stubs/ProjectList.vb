@@ -1,5 +1,5 @@
-' A stand-in for the host CAD program's project list: the *.ipj files of the folder HOST_PROJECTS,
-' in name order. A project file is plain XML, for example
+' A stand-in for the host CAD program's project list and utilities interop. The project list is
+' the *.ipj files of the folder HOST_PROJECTS, in name order. A project file is plain XML, for example
 ' <Project StylesFolder="styles" UseStyleLibrary="ReadOnly"/>, UseStyleLibrary being Yes, ReadOnly or No.
 Namespace IPJPROJECTLISTLib
 

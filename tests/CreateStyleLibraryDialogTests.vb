@@ -30,7 +30,7 @@ Public Class CreateStyleLibraryDialogTests
         Return folder
     End Function
 
-    ''' <summary>Types the folder and clicks OK; when a warning opens, the next step gives its text.</summary>
+    ''' <summary>A step that types the folder and clicks OK.</summary>
     Private Shared Function TypeAndOk(dialog As CreateStyleLibraryDialog, folder As String) As Action
         Return Sub()
                    dialog.NewLibraryTextBox.Text = folder
@@ -45,12 +45,12 @@ Public Class CreateStyleLibraryDialogTests
             Environment.SetEnvironmentVariable("HOST_LOCALE", Nothing)
             Assert.Equal("fr-FR", Thread.CurrentThread.CurrentUICulture.Name)
             Dim shown As Boolean, method As Integer = -1, sources As New List(Of String)
-            Dim result = ShowWith(dialog, Sub()
-                                              shown = dialog.Controls.Cast(Of Control)().All(Function(c) c.Visible AndAlso c.Enabled AndAlso c.Width > 0)
-                                              method = dialog.CreationMethodComboBox.SelectedIndex
-                                              sources = dialog.SourceLibraryComboBox.Items.Cast(Of Object)().Select(Function(item) item.ToString()).ToList()
-                                          End Sub,
-                                  Sub() dialog.CancelButton.PerformClick())
+            ShowWith(dialog, Sub()
+                                 shown = dialog.Controls.Cast(Of Control)().All(Function(c) c.Visible AndAlso c.Enabled AndAlso c.Width > 0)
+                                 method = dialog.CreationMethodComboBox.SelectedIndex
+                                 sources = dialog.SourceLibraryComboBox.Items.Cast(Of Object)().Select(Function(item) item.ToString()).ToList()
+                             End Sub,
+                     Sub() dialog.CancelButton.PerformClick())
             Assert.True(shown)
             Assert.Equal("Create Style Library", dialog.Text)
             Assert.Equal("Copy an existing style library", dialog.CreationMethodComboBox.Items(method))

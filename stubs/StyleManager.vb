@@ -131,6 +131,8 @@ Namespace Autodesk.AutodeskInventor.StyleManager
             Using browser As New FolderBrowserDialog With {.SelectedPath = SelectedPath}
                 ShowDialog = browser.ShowDialog(owner)
                 SelectedPath = browser.SelectedPath
+                ' The host's browser answers OK only with a folder.
+                If Not Directory.Exists(SelectedPath) Then ShowDialog = DialogResult.Cancel
             End Using
         End Function
     End Class

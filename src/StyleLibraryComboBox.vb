@@ -121,7 +121,7 @@ Public Class StyleLibraryComboBox
                 If (Me.Items(e.Index).ReadOnlyStyleLibrary And Not enableReadOnlyItems) Then
                     Dim myBrush As New SolidBrush(System.Drawing.SystemColors.GrayText)
                     e.Graphics.DrawString(Me.Items(e.Index).ToString, e.Font, myBrush, New System.Drawing.RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
-                    myBrush = Nothing
+                    myBrush.Dispose()
                 Else
                     ' Draw the background of the control for each item.
                     e.DrawBackground()
@@ -138,7 +138,7 @@ Public Class StyleLibraryComboBox
                     ' Draw the current item text based on the current Font 
                     ' and the custom brush settings.
                     e.Graphics.DrawString(Me.Items(e.Index).ToString, e.Font, myBrush, New System.Drawing.RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
-                    myBrush = Nothing
+                    myBrush.Dispose()
 
                     ' If the control has focus, draw a focus rectangle around the selected item.
                     e.DrawFocusRectangle()
@@ -197,7 +197,9 @@ Public Class StyleLibraryComboBox
     End Sub
 
     Private Sub StyleLibraryComboBox_LostFocus(sender As Object, e As System.EventArgs) Handles Me.LostFocus
-        ' Restores the last selectable item without running the selection checks.
+        ' Restores the last selectable item without running the selection checks. A box with no
+        ' items has none to restore.
+        If Me.Items.Count = 0 Then Exit Sub
         resettingSelection = True
         SelectedIndex = mruSelectedIndex
         resettingSelection = False

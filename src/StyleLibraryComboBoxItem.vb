@@ -12,16 +12,19 @@ Public Class StyleLibraryComboBoxItem
 
 #Region "Constructor"
     ''' <summary>
-    ''' The path is passed ByRef, and GetStyleLibraryFilesStatus trims a trailing separator from it.
-    ''' The Balloon.xml check below therefore uses the trimmed path, while ItemPath keeps the value
-    ''' stored before trimming.
+    ''' The files checked are those of the library's folder, for a project library its project's
+    ''' styles folder. GetStyleLibraryFilesStatus trims a trailing separator from that folder, so the
+    ''' Balloon.xml check below uses the trimmed folder, while ItemPath keeps the path as given.
     ''' </summary>
     Public Sub New(ByRef type As StyleLibraryComboBoxItemTypeEnum, Optional ByRef path As String = "", Optional ByRef name As String = "")
         Me.type = type
         Me.path = path
         Me.name = name
+        Dim libraryDirectory As String = path
 
         If type = StyleLibraryComboBoxItemTypeEnum.ProjectLibrary Then
+            libraryDirectory = StyleLibraryCommon.GetStyleLibraryDirectory(path)
+
             ' Is the library protected under project control?
             If StyleLibraryCommon.GetStyleManagementStatus(path) = StyleLibraryCommon.StyleManagementStatusEnum.ManagementReadOnly Then
                 readOnlyItem = True
@@ -29,13 +32,13 @@ Public Class StyleLibraryComboBoxItem
         End If
 
         ' Is the library files read-only?
-        If (StyleLibraryCommon.GetStyleLibraryFilesStatus(path) <> StyleLibraryCommon.StyleLibraryFilesStatusEnum.AllWritable) Then
+        If (StyleLibraryCommon.GetStyleLibraryFilesStatus(libraryDirectory) <> StyleLibraryCommon.StyleLibraryFilesStatusEnum.AllWritable) Then
             readOnlyItem = True
         End If
 
         ' Just a quick check by checking balloon library.
-        Dim fileInfo As String = IO.Path.Combine(path, "Balloon.xml")
-        If path <> String.Empty AndAlso IO.File.Exists(fileInfo) Then
+        Dim fileInfo As String = IO.Path.Combine(libraryDirectory, "Balloon.xml")
+        If libraryDirectory <> String.Empty AndAlso IO.File.Exists(fileInfo) Then
             Try
                 ' Opening for write only tests access. The file already exists, so nothing is
                 ' created, and any failure counts as read-only.

@@ -14,6 +14,10 @@ Public Class StyleLibraryComboBoxTests
             OnKeyUp(New KeyEventArgs(key))
         End Sub
 
+        Public Sub LoseFocus()
+            OnLostFocus(EventArgs.Empty)
+        End Sub
+
         Public Function Draw(index As Integer) As Bitmap
             Draw = New Bitmap(200, 20)
             Using canvas = Graphics.FromImage(Draw)
@@ -74,6 +78,14 @@ Public Class StyleLibraryComboBoxTests
             box.ReadOnlyItemsEnabled = True
             box.SelectedIndex = 1
             Assert.Equal(1, box.SelectedIndex)
+        End Using
+        ' A drop-down with no items loses focus with nothing to restore, and its checks go on.
+        Using box As New TestBox
+            box.Items.Clear()
+            box.LoseFocus()
+            box.Items.AddRange(Keeper.Items.Cast(Of Object)().ToArray())
+            box.SelectedIndex = 2
+            Assert.Equal(0, box.SelectedIndex)
         End Using
     End Sub
 

@@ -30,6 +30,13 @@ Friend Module Host
         Return folder
     End Function
 
+    ''' <summary>A project file name.ipj in the folder, whose styles folder is name-styles beside it.</summary>
+    Function Project(folder As String, name As String, useStyleLibrary As String) As String
+        Dim file = Path.Combine(folder, name & ".ipj")
+        IO.File.WriteAllText(file, "<Project StylesFolder=""" & name & "-styles"" UseStyleLibrary=""" & useStyleLibrary & """/>")
+        Return file
+    End Function
+
     ''' <summary>Shows the dialog modally and runs each step on a timer tick meanwhile; a step that opens a modal window blocks, and the next one answers it. What is left open at the end is closed.</summary>
     Function ShowWith(dialog As Form, ParamArray steps As Action()) As DialogResult
         Dim failure As Exception = Nothing

@@ -23,16 +23,12 @@ Public Class StyleLibraryComboBoxItemTests
 
     <Fact>
     Public Sub ProjectLibraryIsReadOnlyWhenItsProjectManagesStylesReadOnlyOrItsStylesFolderIs()
-        Dim projects = Path.Combine(Root, "item-projects")
-        Directory.CreateDirectory(projects)
-        Environment.SetEnvironmentVariable("HOST_PROJECTS", projects)
-        Dim project = Function(name As String, styles As String, useStyleLibrary As String) As String
-                          Dim file = Path.Combine(projects, name & ".ipj")
-                          IO.File.WriteAllText(file, "<Project StylesFolder=""" & styles & """ UseStyleLibrary=""" & useStyleLibrary & """/>")
-                          Return file
-                      End Function
-        Assert.False(New StyleLibraryComboBoxItem(ItemType.ProjectLibrary, project("writes", Library("writes-styles"), "Yes")).ReadOnlyStyleLibrary)
-        Assert.True(New StyleLibraryComboBoxItem(ItemType.ProjectLibrary, project("reads", Library("reads-styles"), "ReadOnly")).ReadOnlyStyleLibrary)
-        Assert.True(New StyleLibraryComboBoxItem(ItemType.ProjectLibrary, project("locked", Library("locked-styles", locked:=True), "Yes")).ReadOnlyStyleLibrary)
+        Environment.SetEnvironmentVariable("HOST_PROJECTS", Root)
+        Library("item-writes-styles")
+        Library("item-reads-styles")
+        Library("item-locked-styles", locked:=True)
+        Assert.False(New StyleLibraryComboBoxItem(ItemType.ProjectLibrary, Project(Root, "item-writes", "Yes")).ReadOnlyStyleLibrary)
+        Assert.True(New StyleLibraryComboBoxItem(ItemType.ProjectLibrary, Project(Root, "item-reads", "ReadOnly")).ReadOnlyStyleLibrary)
+        Assert.True(New StyleLibraryComboBoxItem(ItemType.ProjectLibrary, Project(Root, "item-locked", "Yes")).ReadOnlyStyleLibrary)
     End Sub
 End Class

@@ -11,24 +11,17 @@ Public Class StyleLibraryCommonTests
         Environment.SetEnvironmentVariable("HOST_PROJECTS", projects)
     End Sub
 
-    ''' <summary>A listed project whose styles folder is name-styles beside it.</summary>
-    Private Function Project(name As String, useStyleLibrary As String, Optional folder As String = Nothing) As String
-        Dim file = Path.Combine(If(folder, projects), name & ".ipj")
-        IO.File.WriteAllText(file, "<Project StylesFolder=""" & name & "-styles"" UseStyleLibrary=""" & useStyleLibrary & """/>")
-        Return file
-    End Function
-
     <Fact>
     Public Sub StyleManagementStatusFollowsTheProjectsStyleSettings()
-        Assert.Equal(StatusEnum.ManagementOn, StyleLibraryCommon.GetStyleManagementStatus(Project("writes", "Yes")))
-        Assert.Equal(StatusEnum.ManagementReadOnly, StyleLibraryCommon.GetStyleManagementStatus(Project("reads", "ReadOnly")))
-        Assert.Equal(StatusEnum.ManagementOff, StyleLibraryCommon.GetStyleManagementStatus(Project("ignores", "No")))
+        Assert.Equal(StatusEnum.ManagementOn, StyleLibraryCommon.GetStyleManagementStatus(Project(projects, "writes", "Yes")))
+        Assert.Equal(StatusEnum.ManagementReadOnly, StyleLibraryCommon.GetStyleManagementStatus(Project(projects, "reads", "ReadOnly")))
+        Assert.Equal(StatusEnum.ManagementOff, StyleLibraryCommon.GetStyleManagementStatus(Project(projects, "ignores", "No")))
     End Sub
 
     <Fact>
     Public Sub StyleManagementIsOffForAMissingOrUnlistedProject()
         Assert.Equal(StatusEnum.ManagementOff, StyleLibraryCommon.GetStyleManagementStatus(Path.Combine(projects, "missing.ipj")))
-        Assert.Equal(StatusEnum.ManagementOff, StyleLibraryCommon.GetStyleManagementStatus(Project("elsewhere", "Yes", Root)))
+        Assert.Equal(StatusEnum.ManagementOff, StyleLibraryCommon.GetStyleManagementStatus(Project(Root, "elsewhere", "Yes")))
     End Sub
 
     <Fact>
@@ -44,10 +37,10 @@ Public Class StyleLibraryCommonTests
 
     <Fact>
     Public Sub StylesFolderAndProjectComeFromTheProjectList()
-        Dim listed = Project("listed", "Yes")
+        Dim listed = Project(projects, "listed", "Yes")
         Assert.Equal(Path.Combine(projects, "listed-styles"), StyleLibraryCommon.GetStyleLibraryDirectory(listed))
         Assert.Equal(listed, StyleLibraryCommon.GetIpjFile(listed.ToUpper()).PathName)
-        Dim unlisted = Project("unlisted", "Yes", Root)
+        Dim unlisted = Project(Root, "unlisted", "Yes")
         Assert.Equal(String.Empty, StyleLibraryCommon.GetStyleLibraryDirectory(unlisted))
         Assert.Null(StyleLibraryCommon.GetIpjFile(unlisted))
     End Sub

@@ -37,12 +37,12 @@ Public Class StyleLibraryComboBoxItem
         End If
 
         ' Just a quick check by checking balloon library.
-        Dim fileInfo As String = IO.Path.Combine(libraryDirectory, "Balloon.xml")
-        If libraryDirectory <> String.Empty AndAlso IO.File.Exists(fileInfo) Then
+        Dim filePath As String = IO.Path.Combine(libraryDirectory, "Balloon.xml")
+        If libraryDirectory <> String.Empty AndAlso IO.File.Exists(filePath) Then
             Try
                 ' Opening for write only tests access. The file already exists, so nothing is
                 ' created, and any failure counts as read-only.
-                IO.File.OpenWrite(fileInfo).Close()
+                IO.File.OpenWrite(filePath).Close()
             Catch ex As Exception
                 readOnlyItem = True
             End Try

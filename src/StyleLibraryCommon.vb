@@ -65,8 +65,8 @@ ErrorHandler:
         If IO.Directory.Exists(styleLibraryDirectory) = False Then Return StyleLibraryFilesStatusEnum.None
 
         ' Get current template style library collection.
-        Dim theDefaultStyleLibrary As StyleLibrary = StyleLibrary.TemplateStyleLibrary
-        Dim fileInfo As String = String.Empty
+        Dim theTemplateStyleLibrary As StyleLibrary = StyleLibrary.TemplateStyleLibrary
+        Dim filePath As String = String.Empty
 
         Dim filesChecked As Integer
         Dim readOnlyChecked As Boolean
@@ -74,13 +74,13 @@ ErrorHandler:
         ' From here a failing step is skipped instead of jumping to ErrorHandler, so one
         ' unreadable file does not end the scan.
         On Error Resume Next
-        For Each StyleCollection As StyleCollection In theDefaultStyleLibrary.StyleCollections
-            fileInfo = Path.Combine(styleLibraryDirectory, IO.Path.GetFileName(StyleCollection.Path))
+        For Each StyleCollection As StyleCollection In theTemplateStyleLibrary.StyleCollections
+            filePath = Path.Combine(styleLibraryDirectory, IO.Path.GetFileName(StyleCollection.Path))
 
-            If IO.File.Exists(fileInfo) Then
+            If IO.File.Exists(filePath) Then
                 filesChecked += 1
 
-                If (IO.File.GetAttributes(fileInfo) And System.IO.FileAttributes.ReadOnly) = System.IO.FileAttributes.ReadOnly Then
+                If (IO.File.GetAttributes(filePath) And System.IO.FileAttributes.ReadOnly) = System.IO.FileAttributes.ReadOnly Then
                     readOnlyChecked = True
                 End If
             End If
